@@ -43,14 +43,23 @@ Public NotInheritable Class PartyDataShowPage
     Protected Overrides Async Sub OnNavigatedTo(e As Navigation.NavigationEventArgs)
         prefIndex = DirectCast(e.Parameter, Integer)
         Dim strQuery As String = String.Format("http://omiai-party.jp/top/api/get?format=xml&pref={0}&start=0", prefIndex)
-        Dim client As New HttpClient()
-        Dim value = Await client.GetStringAsync(strQuery)
+        Dim value As String = Nothing
+        Using client As New HttpClient()
+            Try
+                value = Await client.GetStringAsync(strQuery)
+            Catch ex As Exception
+            End Try
+        End Using
+        If value Is Nothing Then
+            Await New Windows.UI.Popups.MessageDialog("パーティー情報を取得できませんでした。").ShowAsync()
+            Return
+        End If
 
         Dim str As String = value
         str = str.Replace("xmlns=""urn:apli-maker:com:api"" xmlns:xsi=""http://www.w3.org/2001/XMLSchema-instance""", "")
         str = str.Replace("&raquo;", "")
         str = str.Replace("&laquo;", "")
-        str = str.Replace("&", "")
+        str = System.Text.RegularExpressions.Regex.Replace(str, "&(?!(amp|lt|gt|quot|apos|#[0-9]+|#x[0-9a-fA-F]+);)", "&amp;")
         Index = 0
         xmldoc = XElement.Parse(str)
         Dim info As New List(Of PartyInfo)()
